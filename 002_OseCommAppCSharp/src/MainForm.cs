@@ -614,7 +614,7 @@ namespace OseCommApp.CSharp
             if (oseComm1.AddDeleteTerminalFiles(dlg.TerminalFilename, (short) dlg.TerminalDrive))
                 listOptions.Items.Add("Delete files");
             else
-                MessageBox.Show("Error in settings for List Files", "Error", MessageBoxButtons.OK,
+                MessageBox.Show("Error in settings for Delete Files", "Error", MessageBoxButtons.OK,
                                 MessageBoxIcon.Error);
         }
 
