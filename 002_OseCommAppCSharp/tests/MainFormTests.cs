@@ -373,7 +373,7 @@ public class MainFormTests
         File.Move(Path.Combine(terminal, "terminal.txt"), Path.Combine(terminal, "away.txt"));
         Thread.Sleep(300);
         File.Move(Path.Combine(terminal, "away.txt"), Path.Combine(terminal, "terminal.txt"));
-        WaitFor(() => Status.First() == "Protocol ended");
+        WaitFor(() => Status.FirstOrDefault() == "Protocol ended");
         Assert.That(Status.Count(s => s.StartsWith("Connected")), Is.EqualTo(2));
 
         Click("buttonStopProtocol");
@@ -383,7 +383,7 @@ public class MainFormTests
         ((NumericUpDown) Find(form, "numericSuccessNoAnswer")).Value = 3;
         DateTime started = DateTime.Now;
         Click("buttonStartProtocol");
-        WaitFor(() => Status.First() == "Protocol ended");
+        WaitFor(() => Status.FirstOrDefault() == "Protocol ended");
         Assert.That((DateTime.Now - started).TotalMilliseconds, Is.GreaterThan(250));
     }
 }
