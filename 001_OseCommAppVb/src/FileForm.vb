@@ -100,10 +100,11 @@ Public Partial Class FileForm
     End Sub
 
     Private Sub buttonSetFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buttonSetFile.Click
-        Dim dialog = New OpenFileDialog()
-        dialog.Multiselect = False
-        If dialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            textPCFile.Text = dialog.FileName
-        End If
+        Using dialog = New OpenFileDialog()
+            dialog.Multiselect = False
+            If dialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+                textPCFile.Text = dialog.FileName
+            End If
+        End Using
     End Sub
 End Class

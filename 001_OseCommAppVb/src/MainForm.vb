@@ -117,58 +117,62 @@ Public Partial Class MainForm
     End Sub
 
     Private Sub buttonTerminalToPC_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles buttonTerminalToPC.Click
-        Dim receiveForm As New FileForm()
-        receiveForm.FormText = "Send File From Terminal to PC"
-        ' Only the receive dialog asks for a download type.
-        receiveForm.UseDownType = True
-        If receiveForm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
-            ' CShort throws OverflowException if the drive is outside the Int16 range. The entry
-            ' is listed only when the queue accepts it.
-            If OseComm1.AddReceiveFileFromTerminal(receiveForm.PcFilename, CType(receiveForm.DownloadType, OseComm.DownType), receiveForm.TerminalFilename, CShort(receiveForm.TerminalDrive), receiveForm.ContinueWhenNotAvailable) Then
-                Me.listOptions.Items.Add("Send file from Terminal To PC")
-            Else
-                MessageBox.Show("Error in settings to receive file from Terminal", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Using receiveForm As New FileForm()
+            receiveForm.FormText = "Send File From Terminal to PC"
+            ' Only the receive dialog asks for a download type.
+            receiveForm.UseDownType = True
+            If receiveForm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
+                ' CShort throws OverflowException if the drive is outside the Int16 range. The entry
+                ' is listed only when the queue accepts it.
+                If OseComm1.AddReceiveFileFromTerminal(receiveForm.PcFilename, CType(receiveForm.DownloadType, OseComm.DownType), receiveForm.TerminalFilename, CShort(receiveForm.TerminalDrive), receiveForm.ContinueWhenNotAvailable) Then
+                    Me.listOptions.Items.Add("Send file from Terminal To PC")
+                Else
+                    MessageBox.Show("Error in settings to receive file from Terminal", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
             End If
-        End If
+        End Using
     End Sub
 
     Private Sub buttonPCToTerminal_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles buttonPCToTerminal.Click
-        Dim sendForm As New FileForm()
-        sendForm.FormText = "Send File From PC to Terminal"
-        If sendForm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
-            If OseComm1.AddTransmitFileToTerminal(sendForm.PcFilename, sendForm.TerminalFilename, CShort(sendForm.TerminalDrive), sendForm.ContinueWhenNotAvailable) Then
-                Me.listOptions.Items.Add("Send file from PC to Terminal")
-            Else
-                MessageBox.Show("Error in settings to send file to Terminal", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Using sendForm As New FileForm()
+            sendForm.FormText = "Send File From PC to Terminal"
+            If sendForm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
+                If OseComm1.AddTransmitFileToTerminal(sendForm.PcFilename, sendForm.TerminalFilename, CShort(sendForm.TerminalDrive), sendForm.ContinueWhenNotAvailable) Then
+                    Me.listOptions.Items.Add("Send file from PC to Terminal")
+                Else
+                    MessageBox.Show("Error in settings to send file to Terminal", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
             End If
-        End If
+        End Using
     End Sub
 
     Private Sub buttonListFiles_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles buttonListFiles.Click
-        Dim listFilesForm As New QueryForm()
-        listFilesForm.FormText = "List Files"
-        ' The dialog opens preset to all files.
-        listFilesForm.TerminalFilename = "*.*" ' use default value
-        If listFilesForm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
-            If OseComm1.AddGetTerminalFileList(listFilesForm.TerminalFilename, CShort(listFilesForm.TerminalDrive)) Then
-                Me.listOptions.Items.Add("List files")
-            Else
-                MessageBox.Show("Error in settings for List Files", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Using listFilesForm As New QueryForm()
+            listFilesForm.FormText = "List Files"
+            ' The dialog opens preset to all files.
+            listFilesForm.TerminalFilename = "*.*" ' use default value
+            If listFilesForm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
+                If OseComm1.AddGetTerminalFileList(listFilesForm.TerminalFilename, CShort(listFilesForm.TerminalDrive)) Then
+                    Me.listOptions.Items.Add("List files")
+                Else
+                    MessageBox.Show("Error in settings for List Files", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
             End If
-        End If
+        End Using
     End Sub
 
     Private Sub buttonDeleteFiles_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles buttonDeleteFiles.Click
-        Dim deleteFilesForm As New QueryForm()
-        deleteFilesForm.FormText = "Delete Files"
-        deleteFilesForm.TerminalFilename = "*.*" ' use default value
-        If deleteFilesForm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
-            If OseComm1.AddDeleteTerminalFiles(deleteFilesForm.TerminalFilename, CShort(deleteFilesForm.TerminalDrive)) Then
-                Me.listOptions.Items.Add("Delete files")
-            Else
-                MessageBox.Show("Error in settings for Delete Files", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Using deleteFilesForm As New QueryForm()
+            deleteFilesForm.FormText = "Delete Files"
+            deleteFilesForm.TerminalFilename = "*.*" ' use default value
+            If deleteFilesForm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
+                If OseComm1.AddDeleteTerminalFiles(deleteFilesForm.TerminalFilename, CShort(deleteFilesForm.TerminalDrive)) Then
+                    Me.listOptions.Items.Add("Delete files")
+                Else
+                    MessageBox.Show("Error in settings for Delete Files", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
             End If
-        End If
+        End Using
     End Sub
 #End Region
 

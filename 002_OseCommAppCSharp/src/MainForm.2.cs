@@ -124,7 +124,7 @@ namespace OseCommApp.CSharp
 
         private void buttonTerminalToPC_Click(object sender, EventArgs e)
         {
-            FileForm dlg = new FileForm();
+            using FileForm dlg = new FileForm();
 
             dlg.FormText = "Send File From Terminal to PC";
             dlg.UseDownType = true;
@@ -146,7 +146,7 @@ namespace OseCommApp.CSharp
 
         private void buttonPCToTerminal_Click(object sender, EventArgs e)
         {
-            FileForm dlg = new FileForm();
+            using FileForm dlg = new FileForm();
 
             dlg.FormText = "Send File From PC to Terminal";
             if (dlg.ShowDialog() == DialogResult.OK)
@@ -165,7 +165,7 @@ namespace OseCommApp.CSharp
 
         private void buttonListFiles_Click(object sender, EventArgs e)
         {
-            QueryForm dlg = new QueryForm();
+            using QueryForm dlg = new QueryForm();
 
             dlg.FormText = "List Files";
             // Defaults the pattern to all files. Deleting with "*.*" removes every file on the
@@ -187,7 +187,7 @@ namespace OseCommApp.CSharp
 
         private void buttonDeleteFiles_Click(object sender, EventArgs e)
         {
-            QueryForm dlg = new QueryForm();
+            using QueryForm dlg = new QueryForm();
 
             dlg.FormText = "Delete Files";
             dlg.TerminalFilename = "*.*";

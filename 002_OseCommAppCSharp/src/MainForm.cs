@@ -550,7 +550,7 @@ namespace OseCommApp.CSharp
         {
             // UseDownType shows the download type choice in the dialog; its value and the drive
             // are cast to OseComm.DownType and short for the component.
-            var dlg = new FileForm
+            using var dlg = new FileForm
                           {
                               FormText = "Send File From Terminal to PC",
                               UseDownType = true
@@ -571,7 +571,7 @@ namespace OseCommApp.CSharp
 
         private void buttonPCToTerminal_Click(object sender, EventArgs e)
         {
-            var dlg = new FileForm
+            using var dlg = new FileForm
                           {
                               FormText = "Send File From PC to Terminal"
                           };
@@ -588,7 +588,7 @@ namespace OseCommApp.CSharp
         {
             // Starts the filename pattern at "*.*" so that, by default, all files on the chosen
             // drive are listed.
-            var dlg = new QueryForm
+            using var dlg = new QueryForm
                           {
                               FormText = "List Files",
                               TerminalFilename = "*.*"
@@ -605,7 +605,7 @@ namespace OseCommApp.CSharp
         {
             // Uses the same query dialog and "*.*" default as listing, but queues a delete of the
             // matching files.
-            var dlg = new QueryForm
+            using var dlg = new QueryForm
                           {
                               FormText = "Delete Files",
                               TerminalFilename = "*.*"
@@ -662,7 +662,7 @@ namespace OseCommApp.CSharp
         private void buttonSetVariable_Click(object sender, EventArgs e)
         {
             // IsSetVariable true makes the dialog ask for a key and a value.
-            var dlg = new VariablesForm
+            using var dlg = new VariablesForm
                           {
                               FormText = "Set variable",
                               IsSetVariable = true
@@ -680,7 +680,7 @@ namespace OseCommApp.CSharp
         {
             // In get mode the dialog supplies a key, whether to include the terminal ID, and a
             // data format; all three go to AddGetVariables.
-            var dlg = new VariablesForm
+            using var dlg = new VariablesForm
                           {
                               FormText = "Get variable(s)",
                               IsSetVariable = false
