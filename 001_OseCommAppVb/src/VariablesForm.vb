@@ -32,7 +32,7 @@ Public Class VariablesForm
     ''' <summary>
     ''' Initializes form data and UI components
     ''' </summary>
-    Private Sub QueryForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub VariablesForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
 
         Me.Text = _formText
 
