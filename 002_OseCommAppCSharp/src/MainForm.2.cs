@@ -14,7 +14,7 @@ namespace OseCommApp.CSharp
             InitializeComponent();
         }
 
-        private void Form1_Load(object sender, EventArgs e)
+        private void MainForm_Load(object sender, EventArgs e)
         {
             comboPort.Items.AddRange(SerialPort.GetPortNames());
 

@@ -418,7 +418,7 @@ namespace OseCommApp.CSharp
             this.Controls.Add(this.comboPort);
             this.Name = "MainForm";
             this.Text = "Form1";
-            this.Load += new System.EventHandler(this.Form1_Load);
+            this.Load += new System.EventHandler(this.MainForm_Load);
             ((System.ComponentModel.ISupportInitialize)(this.numericSuccessNoAnswer)).EndInit();
             this.groupBox1.ResumeLayout(false);
             this.groupBox2.ResumeLayout(false);
@@ -428,7 +428,7 @@ namespace OseCommApp.CSharp
 
         #endregion
 
-        private void Form1_Load(object sender, EventArgs e)
+        private void MainForm_Load(object sender, EventArgs e)
         {
             // With no serial ports nothing is selected, and buttonStartProtocol_Click then returns
             // without doing anything.
