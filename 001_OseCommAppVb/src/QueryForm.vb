@@ -12,10 +12,9 @@ Public Class QueryForm
 
     Private _fileName As String = ""  ' Terminal file
     ''' <summary>
-    ''' Holds the drive list index (0 RAM Disk, 1 Internal Disk, 2 Default Disk) as a string; the
-    ''' getter and Load both convert it back to an integer.
+    ''' Holds the drive list index (0 RAM Disk, 1 Internal Disk, 2 Default Disk).
     ''' </summary>
-    Private _terminalDrive As String = 0 ' Terminal drive
+    Private _terminalDrive As Integer = 0 ' Terminal drive
     Private _formText As String = ""  ' Text to display in form title bar.
 
     ''' <summary>
@@ -33,7 +32,7 @@ Public Class QueryForm
         textTerminalFile.Text = _fileName
         ' TerminalDrive = 1 selects "Internal Disk"; a value outside -1 to 2 throws when assigned
         ' to SelectedIndex.
-        Me.comboDrive.SelectedIndex = CType(_terminalDrive, Integer)
+        Me.comboDrive.SelectedIndex = _terminalDrive
     End Sub
 
     ''' <summary>
@@ -53,7 +52,7 @@ Public Class QueryForm
     ''' </summary>
     Public Property TerminalDrive() As Integer
         Get
-            Return CType(_terminalDrive, Integer)
+            Return _terminalDrive
         End Get
         Set(ByVal value As Integer)
             _terminalDrive = value
