@@ -90,7 +90,7 @@ Public Partial Class MainForm
 #Region "Protocol commands"
     Private Sub buttonGetTimeDate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles buttonGetTimeDate.Click
         ' The entry is listed only when the queue accepts the task.
-        If OseComm1.AddGetTerminalTimeDate(CType(0, OseComm.TimeDateFmt)) Then
+        If OseComm1.AddGetTerminalTimeDate(OseComm.TimeDateFmt.LocalTimeDate) Then
             Me.listOptions.Items.Add("Get Time Date")
         End If
     End Sub
