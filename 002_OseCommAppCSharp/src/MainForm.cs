@@ -637,7 +637,7 @@ namespace OseCommApp.CSharp
         {
             // The designer sets no range on the bar, so it uses the ProgressBar default of 0 to
             // 100.
-            progressFileTransfer.Value = (int) e.Progress;
+            progressFileTransfer.Value = e.Progress;
         }
 
         private void oseComm1_StatusInformation(object sender, StatusInformationEventArgs e)
